@@ -51,9 +51,9 @@ Public Class IP_AdmissionRequisition
             type = "OBRequest"
         End If
         Dim iDate As DateTime = Nothing
-        _grenscript.ConvertToDate(Request("vdate").ToString, iDate, "dd/MM/yyyy")
-        ' An empty vdate falls back to today; otherwise the parsed dd/MM/yyyy date is used.
-        _dt = _IPAdmissionBLL.GetAdmissionRequisition(type, Session("HoCode"), IIf(Request("vdate").ToString = "", Date.Now, iDate))
+        _grenscript.ConvertToDate(Request("vdate"), iDate, "dd/MM/yyyy")
+        ' An empty or missing vdate falls back to today; otherwise the parsed dd/MM/yyyy date is used.
+        _dt = _IPAdmissionBLL.GetAdmissionRequisition(type, Session("HoCode"), IIf(Request("vdate") = "", Date.Now, iDate))
 
         rptAdmissionRqstn.DataSource = _dt
         rptAdmissionRqstn.DataBind()

@@ -31,10 +31,15 @@ Public Class PageTests
         AddRequisition(HoCode, "OBRequest", Date.Now.AddDays(-1), yesterday)
 
         Dim html = Await Client.GetStringAsync(PageUrl(Nothing))
+        Dim withoutVdate = Await Client.GetAsync(PageUrl(Nothing).Replace("?vdate=", ""))
+        Dim htmlWithoutVdate = Await withoutVdate.Content.ReadAsStringAsync()
 
         Scalar("DELETE FROM ip_admission_requisition WHERE ptc_ptname IN (@p0, @p1)", today, yesterday)
         Assert.Contains(today, html)
         Assert.DoesNotContain(yesterday, html)
+        Assert.Equal(Net.HttpStatusCode.OK, withoutVdate.StatusCode)
+        Assert.Contains(today, htmlWithoutVdate)
+        Assert.DoesNotContain(yesterday, htmlWithoutVdate)
     End Function
 
     <Fact>
