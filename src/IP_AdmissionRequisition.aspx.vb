@@ -30,7 +30,7 @@ Public Class IP_AdmissionRequisition
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' This runs on every load, so pagination is set up again after each partial postback.
-        _grenscript.RunScript(CType(Me, Object), "setPageNation()", False)
+        _grenscript.RunScript(Me, "setPageNation()", False)
         ' Binding only on the first load lets postbacks rebuild the rows with their ticked boxes,
         ' which Save reads.
         If Not IsPostBack Then
@@ -62,9 +62,6 @@ Public Class IP_AdmissionRequisition
     Private Function SaveAdmissionRequisition() As Boolean
         Try
             Dim _Obj As New List(Of AdmissionRequisitionDto)
-            Dim _IPAdmissionBLL As New IPAdmissionBLL()
-            Dim _dt As New DataTable
-            Dim isSave As Boolean = False
             ' Only ticked rows are closed; each one is stamped with the current user and time.
             For k As Integer = 0 To rptAdmissionRqstn.Items.Count - 1
                 If CType(rptAdmissionRqstn.Items(k).FindControl("chkReqClose"), HtmlControls.HtmlInputCheckBox).Checked = True Then
@@ -76,8 +73,7 @@ Public Class IP_AdmissionRequisition
                     _Obj.Add(fObj)
                 End If
             Next
-            isSave = _IPAdmissionBLL.UpdateAdmissionRequisition(_Obj)
-            Return isSave
+            Return _IPAdmissionBLL.UpdateAdmissionRequisition(_Obj)
         Catch ex As Exception
             _grenscript.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " + ex.Message + " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
@@ -90,7 +86,7 @@ Public Class IP_AdmissionRequisition
         End If
         ' The key joins the current second with a random number so that two blocks registered in
         ' the same second get different keys; a repeated key would be skipped.
-        System.Web.UI.ScriptManager.RegisterClientScriptBlock(CType(Me, Page), Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
+        System.Web.UI.ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
     End Sub
 
     Protected Sub BtnLoadData_ServerClick(sender As Object, e As EventArgs) Handles BtnLoadData.ServerClick
