@@ -25,12 +25,12 @@ Public Class IP_AdmissionRequisition
 
     Dim _dt As New DataTable
     Private _IPAdmissionBLL As New IPAdmissionBLL()
-    Private _grenscript As New GenFunction
+    Private _genFunction As New GenFunction
     Private type As String = ""
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' This runs on every load, so pagination is set up again after each partial postback.
-        _grenscript.RunScript(Me, "setPageNation()", False)
+        _genFunction.RunScript(Me, "setPageNation()", False)
         ' Binding only on the first load lets postbacks rebuild the rows with their ticked boxes,
         ' which Save reads.
         If Not IsPostBack Then
@@ -51,7 +51,7 @@ Public Class IP_AdmissionRequisition
             type = "OBRequest"
         End If
         Dim iDate As DateTime = Nothing
-        _grenscript.ConvertToDate(Request("vdate"), iDate, "dd/MM/yyyy")
+        _genFunction.ConvertToDate(Request("vdate"), iDate, "dd/MM/yyyy")
         ' An empty or missing vdate falls back to today; otherwise the parsed dd/MM/yyyy date is used.
         _dt = _IPAdmissionBLL.GetAdmissionRequisition(type, Session("HoCode"), IIf(Request("vdate") = "", Date.Now, iDate))
 
@@ -75,7 +75,7 @@ Public Class IP_AdmissionRequisition
             Next
             Return _IPAdmissionBLL.UpdateAdmissionRequisition(_Obj)
         Catch ex As Exception
-            _grenscript.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " + ex.Message + " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFunction.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " + ex.Message + " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Function
     Private Sub RunScript(ByVal Script As String, Optional ByVal addScriptTag As Boolean = False)
@@ -103,7 +103,7 @@ Public Class IP_AdmissionRequisition
                 RunScript("ShowError('Info','Data cannot be saved. ')", False)
             End If
         Catch ex As Exception
-            _grenscript.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " + ex.Message + " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFunction.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " + ex.Message + " Exception Path : " + System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
 End Class
