@@ -19,7 +19,7 @@ Public Class Browser
 End Class
 
 ''' <summary>
-''' The page's jobs, one test a job, in a browser against the site as the start command runs it.
+''' What a user does on the page, in a browser against the site as the start command runs it.
 ''' </summary>
 Public Class BrowserTests
     Implements IClassFixture(Of Browser)
